@@ -94,9 +94,9 @@ Public Module Common
     End Structure
 
     ''' <summary>
-    ''' Splits at the last backslash and then at the last dot of the name. For example,
+    ''' Splits at the last backslash or slash and then at the last dot of the name. For example,
     ''' C:\maps\a.b.tif gives Path C:\maps\ (with trailing backslash), Name a.b.tif, ShortName a.b
-    ''' and Ext tif.
+    ''' and Ext tif; /maps/a.b.tif gives Path /maps/ and the same Name, ShortName and Ext.
     ''' </summary>
     Public Function SplitFileName(FileNameString As String) As FileNameStructure
         Dim FileNameLength As Integer
@@ -110,13 +110,13 @@ Public Module Common
 
         FileName.LongName = FileNameString
 
-        If InStr(FileNameString, "\") > 0 Then
+        If InStr(FileNameString, "\") > 0 Or InStr(FileNameString, "/") > 0 Then
 
             FileNameLength = Len(FileNameString)
             ' The InStr check guarantees a match before StringPointer reaches 0, where Mid would
             ' throw.
             For StringPointer = Len(FileNameString) To 0 Step -1
-                If Mid(FileNameString, StringPointer, 1) = "\" Then
+                If Mid(FileNameString, StringPointer, 1) = "\" Or Mid(FileNameString, StringPointer, 1) = "/" Then
                     FileName.Path = Mid(FileNameString, 1, StringPointer)
                     FileName.Name = Mid(FileNameString, StringPointer + 1, Len(FileNameString) - StringPointer)
                     Exit For
