@@ -1,0 +1,64 @@
+Imports System.IO
+
+Public Class ToolTests
+
+    <Fact>
+    Public Sub CalcDpiComputesFromMillimetresAndAgainForAnotherUnit()
+        Dim Window As New CalcDpi
+        Window.Show()
+        Part(Window, "PhyWidthValue").Text = "50.8"
+        Part(Window, "PhyHeightValue").Text = "50.8"
+        Part(Window, "PixWidthValue").Text = "600"
+        Part(Window, "PixHeightValue").Text = "400"
+        Click(Window, "CalculateItem")
+        Assert.Equal({"300", "200", "250"}, {Part(Window, "HorResValue").Text, Part(Window, "VerResValue").Text, Part(Window, "ResValue").Text})
+
+        Part(Window, "UnitBox").Text = "inch"
+        Assert.Equal("Physical width in inch", Part(Window, "PhyWidthLabel").Text)
+        Assert.Equal(CStr(600 / 50.8), Part(Window, "HorResValue").Text)
+        Window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub JprEditSavesOverABackupAndRetrievesIt()
+        Dim Folder = NewFolder()
+        Dim JprFile = WriteLines(Folder & "area.jpr", "nm=area")
+        Answer(JprFile)
+        Dim Window As New JprEdit
+        Window.Show()
+        Assert.Contains("Explanation of the variables used in a JPR-file", Part(Window, "JprInfoBox").Text)
+        Assert.Equal("nm=area" & EndLine, Part(Window, "DataBox").Text)
+
+        Part(Window, "DataBox").Text = "nm=edited"
+        Click(Window, "SaveItem")
+        Assert.Equal("nm=edited", File.ReadAllText(JprFile))
+        Assert.Equal("nm=area" & EndLine, File.ReadAllText(Folder & "area.bak"))
+
+        Answer(Folder & "area.bak")
+        Click(Window, "RetrieveItem")
+        Assert.Equal("nm=area" & EndLine, Part(Window, "DataBox").Text)
+        Click(Window, "SaveItem")
+        Assert.Equal("nm=area" & EndLine, File.ReadAllText(JprFile))
+        Assert.Equal("nm=edited", File.ReadAllText(Folder & "area.bak"))
+        Window.Close()
+    End Sub
+
+    <Fact>
+    Public Sub PagesBreakLinesAtASpaceOrCommaOrCutALongWord()
+        Assert.Equal("alpha " & EndLine & "beta," & EndLine & "gamma" & EndLine & "abcdefgh" & EndLine & "ij" & EndLine,
+                     ConvertToMaxLineSize("alpha beta,gamma" & EndLine & "abcdefghij", 8))
+
+        BuildPages("a b c d e", 2, 2)
+        Assert.Equal(2, NumberOfPages)
+        Assert.Equal({"a " & EndLine & "b " & EndLine, "c " & EndLine & "d " & EndLine, "e" & EndLine & EndLine}, PageToPrint)
+    End Sub
+
+    <Fact>
+    Public Sub FileNamesSplitAlikeAtBackslashOrSlash()
+        Dim Windows = SplitFileName("C:\maps\a.b.tif")
+        Dim Unix = SplitFileName("/home/u/maps/a.b.tif")
+        Assert.Equal({"C:\maps\", "a.b.tif", "a.b", "tif"}, {Windows.Path, Windows.Name, Windows.ShortName, Windows.Ext})
+        Assert.Equal({"/home/u/maps/", "a.b.tif", "a.b", "tif"}, {Unix.Path, Unix.Name, Unix.ShortName, Unix.Ext})
+    End Sub
+
+End Class

@@ -1,0 +1,84 @@
+Imports System.IO
+Imports System.Reflection
+
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' Plays the user for the tests: answers the program's file dialogs and message boxes in the order
+''' given, and reaches the controls that the forms keep as Friend.
+''' </summary>
+Public Module User
+
+    Private ReadOnly Replies As New Queue(Of String)
+    Private Clock As Timer
+
+    ''' <summary>
+    ''' The text of every message box answered since the last call of Answer.
+    ''' </summary>
+    Public ReadOnly Messages As New List(Of String)
+
+    ''' <summary>
+    ''' Queues the replies: a path for a file dialog, or a button's text (Yes, No, OK, Cancel) for a
+    ''' file dialog or message box. A timer on the calling thread gives them while the box is open.
+    ''' </summary>
+    Public Sub Answer(ParamArray Texts As String())
+        Replies.Clear()
+        Messages.Clear()
+        For Each Reply In Texts
+            Replies.Enqueue(Reply)
+        Next
+        If Clock IsNot Nothing Then Clock.Dispose()
+        Clock = New Timer With {.Interval = 50}
+        AddHandler Clock.Tick, AddressOf GiveReply
+        Clock.Start()
+    End Sub
+
+    Private Sub GiveReply(sender As Object, e As EventArgs)
+        For Each Box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
+            Dim Text = If(Replies.Count > 0, Replies.Dequeue(), "(none left)")
+            Dim Buttons = Box.Controls.OfType(Of Button)()
+            If Box.GetType().Name = "MessageBoxForm" Then
+                Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+            ElseIf Text <> "Cancel" Then
+                Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
+                Text = "Open"
+            End If
+            Buttons.First(Function(b) b.Text = Text).PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' The control or field that a form keeps under this name, whether public or not.
+    ''' </summary>
+    Public Function Part(Owner As Object, Name As String) As Object
+        Dim Flags = BindingFlags.Public Or BindingFlags.NonPublic Or BindingFlags.Instance
+        Dim Member = Owner.GetType().GetProperty(Name, Flags)
+        If Member IsNot Nothing Then Return Member.GetValue(Owner)
+        Return Owner.GetType().GetField(Name, Flags).GetValue(Owner)
+    End Function
+
+    ''' <summary>
+    ''' Clicks a menu item as the user does; a disabled item does nothing.
+    ''' </summary>
+    Public Sub Click(Owner As Form, Item As String)
+        CType(Part(Owner, Item), ToolStripItem).PerformClick()
+    End Sub
+
+    ''' <summary>
+    ''' A new empty folder, its path ending in "/".
+    ''' </summary>
+    Public Function NewFolder() As String
+        Dim Folder = Path.Combine(Path.GetTempPath(), "dordatra-" & Guid.NewGuid().ToString("N")) & "/"
+        Directory.CreateDirectory(Folder)
+        Return Folder
+    End Function
+
+    ''' <summary>
+    ''' Writes the lines with the program's line end, CRLF, after each.
+    ''' </summary>
+    Public Function WriteLines(FileName As String, ParamArray Lines As String()) As String
+        File.WriteAllText(FileName, String.Join(EndLine, Lines) & EndLine)
+        Return FileName
+    End Function
+
+End Module
