@@ -7,7 +7,7 @@ Public Class MapBuildTests
     ''' calibration points (the first Points filled), 40 the projection setup, then the moving map
     ''' lines with the four corners.
     ''' </summary>
-    Private Function MapLines(Title As String, ImageName As String, Projection As String, Points As String(), MmPoints As Integer) As List(Of String)
+    Friend Shared Function MapLines(Title As String, ImageName As String, Projection As String, Points As String(), MmPoints As Integer) As List(Of String)
         Dim Lines As New List(Of String) From {
             "OziExplorer Map Data File Version 2.2", Title, ImageName, "1 ,Map Code,",
             "WGS 84,WGS 84,   0.0000,   0.0000,WGS 84", "Reserved 1", "Reserved 2", "Magnetic Variation,,,E",
@@ -24,7 +24,7 @@ Public Class MapBuildTests
         Return Lines
     End Function
 
-    Private ReadOnly ThreePoints As String() = {
+    Friend Shared ReadOnly ThreePoints As String() = {
         ",xy,    0,    0,in, deg,  52, 30.0000,N,    4, 15.0000,E, grid,   ,           ,           ,N",
         ",xy,  400,    0,in, deg,  52, 30.0000,N,    5, 15.0000,E, grid,   ,           ,           ,N",
         ",xy,  400,  300,in, deg,  51, 45.0000,S,    5, 15.0000,W, grid,   ,           ,           ,N"}

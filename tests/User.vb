@@ -43,7 +43,13 @@ Public Module User
                 Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
                 Text = "Open"
             End If
-            Buttons.First(Function(b) b.Text = Text).PerformClick()
+            ' A reply that fits no button is kept in Messages, and the box closes by its last button.
+            Dim Button = Buttons.FirstOrDefault(Function(b) b.Text = Text)
+            If Button Is Nothing Then
+                Messages.Add("No button for the reply " & Text)
+                Button = Buttons.Last()
+            End If
+            Button.PerformClick()
         Next
     End Sub
 
