@@ -20,14 +20,6 @@ Public Class GdalTests
         Return Folder & Name
     End Function
 
-    Private Function Build(Window As Form, ParamArray Replies As String()) As String
-        Answer(Replies)
-        Window.Show()
-        Click(Window, "ExtractItem")
-        Click(Window, "BuildItem")
-        Return Part(Window, "JprDataBox").Text
-    End Function
-
     <Theory>
     <InlineData(GetType(PdfInfo), "area.pdf", "PDF")>
     <InlineData(GetType(TiffInfo), "area.tif", "GTiff")>

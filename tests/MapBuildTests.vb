@@ -33,11 +33,8 @@ Public Class MapBuildTests
     Public Sub OziMapBuildsAndSavesAJprBesideIt()
         Dim Folder = NewFolder()
         Dim MapFile = WriteLines(Folder & "area.map", MapLines("Area", "C:\maps\area.png", "Mercator", ThreePoints, 4).ToArray())
-        Answer(MapFile)
         Dim Window As New OziBuild
-        Window.Show()
-        Click(Window, "ExtractItem")
-        Click(Window, "BuildItem")
+        Build(Window, MapFile)
         Click(Window, "SaveItem")
         Window.Close()
 
@@ -51,13 +48,7 @@ Public Class MapBuildTests
     Public Sub OziMapWithoutBoundaryCalibratesWithReferencePoints()
         Dim Folder = NewFolder()
         Dim MapFile = WriteLines(Folder & "area.map", MapLines("Area", "C:\maps\area.ozf2", "Transverse Mercator", ThreePoints, 2).ToArray())
-        Answer(MapFile)
-        Dim Window As New OziBuild
-        Window.Show()
-        Click(Window, "ExtractItem")
-        Click(Window, "BuildItem")
-        Dim Jpr As String = Part(Window, "JprDataBox").Text
-        Window.Close()
+        Dim Jpr = Build(New OziBuild, MapFile)
 
         Assert.Contains("it=ozf2" & EndLine, Jpr)
         Assert.Contains("pr=transverse mercator" & EndLine & "pp=" & EndLine, Jpr)

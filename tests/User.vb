@@ -71,6 +71,17 @@ Public Module User
     End Sub
 
     ''' <summary>
+    ''' Opens a build window on the file of the first reply, extracts and builds; gives the JPR text.
+    ''' </summary>
+    Public Function Build(Window As Form, ParamArray Replies As String()) As String
+        Answer(Replies)
+        Window.Show()
+        Click(Window, "ExtractItem")
+        Click(Window, "BuildItem")
+        Return Part(Window, "JprDataBox").Text
+    End Function
+
+    ''' <summary>
     ''' A new empty folder, its path ending in "/".
     ''' </summary>
     Public Function NewFolder() As String
