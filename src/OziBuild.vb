@@ -322,7 +322,7 @@ Public Class OziBuild
         JprData.zn = Trim(GeoDataLineField(14))
         If JprData.zn <> "" Then
             'Determine North or South zone
-            If CDbl(VertexPoint(1).y) > 0 Then
+            If CDbl(VertexPoint(1).lat) > 0 Then
                 JprData.zn &= "t"
             Else
                 JprData.zn &= "j"

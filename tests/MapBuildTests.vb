@@ -58,6 +58,13 @@ Public Class MapBuildTests
     End Sub
 
     <Fact>
+    Public Sub OziUtmZoneTakesTheHemisphereOfTheBoundary()
+        Dim Points = ThreePoints.Select(Function(Point) Point.Replace("grid,   ,", "grid, 32,")).ToArray()
+        Dim MapFile = WriteLines(NewFolder() & "area.map", MapLines("Area", "C:\maps\area.png", "(UTM) Universal Transverse Mercator", Points, 4).ToArray())
+        Assert.Contains("pr=utm" & EndLine & "zn=32t" & EndLine, Build(New OziBuild, MapFile))
+    End Sub
+
+    <Fact>
     Public Sub MobacMapBuildsAndSavesAJprAndItsScaleFollowsTheDpi()
         Dim Folder = NewFolder()
         Dim Lines = MapLines("Tiles", "tiles.png", "Mercator", ThreePoints, 4)
