@@ -106,7 +106,7 @@ Public Class OziBuild
         ImageDiagonal = 0
         GeoData = ""
         ' Clears results from any earlier file, so a new selection never reuses old JPR data.
-        ClearJprData()
+        JprData = ClearJprData()
         With FileFinder
             .Filter = "Ozi MAP-file(*.map)|*.map"
             .Multiselect = False
@@ -155,7 +155,7 @@ Public Class OziBuild
         SaveItem.Enabled = False
         ' Each extraction starts from cleared JPR data, so values from a previous run don't leak
         ' into this one.
-        ClearJprData()
+        JprData = ClearJprData()
         'Split the GeoData per line
         Dim Lines As String() = Split(GeoData, EndLine)
         GeoDataLineCount = Lines.Length - 1

@@ -65,6 +65,21 @@ Public Class MapBuildTests
     End Sub
 
     <Fact>
+    Public Sub OziExtractionKeepsNothingOfTheEarlierMap()
+        Dim Folder = NewFolder()
+        Dim Lines = MapLines("Area", "C:\maps\area.png", "Mercator", ThreePoints, 4)
+        Dim Window As New OziBuild
+        Build(Window, WriteLines(Folder & "first.map", Lines.ToArray()))
+        Lines.RemoveAll(Function(Line) Line.StartsWith("MM1B"))
+        Answer(WriteLines(Folder & "second.map", Lines.ToArray()))
+        Click(Window, "SelectItem")
+        Click(Window, "ExtractItem")
+        Click(Window, "BuildItem")
+        Assert.Contains("sc=1:0" & EndLine, Part(Window, "JprDataBox").Text)
+        Window.Close()
+    End Sub
+
+    <Fact>
     Public Sub MobacMapBuildsAndSavesAJprAndItsScaleFollowsTheDpi()
         Dim Folder = NewFolder()
         Dim Lines = MapLines("Tiles", "tiles.png", "Mercator", ThreePoints, 4)
