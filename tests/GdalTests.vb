@@ -50,6 +50,15 @@ Public Class GdalTests
     End Sub
 
     <Fact>
+    Public Sub PngBesideTheGeoPdfIsUsedWhenTheUserAgrees()
+        Dim Map = MakeMap("area.pdf", "-of PDF")
+        MakeMap("area.png", "-of PNG")
+        Dim Jpr = Build(New PdfBuild, Map, "Yes", "No")
+        Assert.StartsWith("A corresponding imagefile (" & Folder & "area.png) exits.", Messages.First())
+        Assert.Contains("it=png" & EndLine, Jpr)
+    End Sub
+
+    <Fact>
     Public Sub OneDigitUtmZoneIsPadded()
         File.Move(MakeMap("area.tif", "-a_srs EPSG:32605"), Folder & "zone.tif")
         Dim Jpr = Build(New TiffBuild, Folder & "zone.tif", "OK", "No")
