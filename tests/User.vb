@@ -35,7 +35,7 @@ Public Module User
 
     Private Sub GiveReply(sender As Object, e As EventArgs)
         For Each Box In Application.OpenForms.Cast(Of Form).Where(Function(f) f.Modal).ToList()
-            Dim Text = If(Replies.Count > 0, Replies.Dequeue(), "(none left)")
+            Dim Text = If(Replies.Count > 0, Replies.Dequeue(), "Cancel")
             Dim Buttons = Box.Controls.OfType(Of Button)()
             If Box.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
