@@ -39,9 +39,12 @@ Public Module User
             Dim Buttons = Box.Controls.OfType(Of Button)()
             If Box.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
-            ElseIf Text <> "Cancel" Then
-                Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
-                Text = "Open"
+            Else
+                StopThumbnails(Box)
+                If Text <> "Cancel" Then
+                    Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
+                    Text = "Open"
+                End If
             End If
             ' A reply that fits no button is kept in Messages, and the box closes by its last button.
             Dim Button = Buttons.FirstOrDefault(Function(b) b.Text = Text)
@@ -50,6 +53,22 @@ Public Module User
                 Button = Buttons.Last()
             End If
             Button.PerformClick()
+        Next
+    End Sub
+
+    ''' <summary>
+    ''' Mono's file dialog draws thumbnails of the pictures it lists on a thread that, holding a lock,
+    ''' waits for this thread; closing the dialog takes that lock. The thread is told to stop and its
+    ''' waiting calls are served before the dialog closes, or both threads would wait for ever.
+    ''' </summary>
+    Private Sub StopThumbnails(Dialog As Form)
+        Dim View = Dialog.Controls.Cast(Of Control).First(Function(c) c.GetType().Name = "MWFFileView")
+        Dim Creator = Part(View, "thumbCreator")
+        If Creator Is Nothing Then Return
+        Creator.GetType().GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Creator, True)
+        For Turn = 1 To 20
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
         Next
     End Sub
 
