@@ -11,6 +11,7 @@ Public Module User
 
     Private ReadOnly Replies As New Queue(Of String)
     Private Clock As Timer
+    Private ReadOnly EmptyFolder As String = NewFolder()
 
     ''' <summary>
     ''' The text of every message box answered since the last call of Answer.
@@ -28,6 +29,8 @@ Public Module User
             Replies.Enqueue(Reply)
         Next
         If Clock IsNot Nothing Then Clock.Dispose()
+        SelectFile.FileName = ""
+        OpenDialogsInAnEmptyFolder()
         Clock = New Timer With {.Interval = 50}
         AddHandler Clock.Tick, AddressOf GiveReply
         Clock.Start()
@@ -39,12 +42,9 @@ Public Module User
             Dim Buttons = Box.Controls.OfType(Of Button)()
             If Box.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
-            Else
-                StopThumbnails(Box)
-                If Text <> "Cancel" Then
-                    Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
-                    Text = "Open"
-                End If
+            ElseIf Text <> "Cancel" Then
+                Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
+                Text = "Open"
             End If
             ' A reply that fits no button is kept in Messages, and the box closes by its last button.
             Dim Button = Buttons.FirstOrDefault(Function(b) b.Text = Text)
@@ -54,22 +54,18 @@ Public Module User
             End If
             Button.PerformClick()
         Next
+        OpenDialogsInAnEmptyFolder()
     End Sub
 
     ''' <summary>
-    ''' Mono's file dialog draws thumbnails of the pictures it lists on a thread that, holding a lock,
-    ''' waits for this thread; closing the dialog takes that lock. The thread is told to stop and its
-    ''' waiting calls are served before the dialog closes, or both threads would wait for ever.
+    ''' Mono's file dialog opens in the folder of the last file chosen and draws thumbnails of the
+    ''' pictures there on a thread that can deadlock with the dialog's closing or corrupt GDI+'s heap.
+    ''' Every dialog opens in an empty folder instead (Answer clears the file that the shared dialog
+    ''' remembers); a reply names the whole path.
     ''' </summary>
-    Private Sub StopThumbnails(Dialog As Form)
-        Dim View = Dialog.Controls.Cast(Of Control).First(Function(c) c.GetType().Name = "MWFFileView")
-        Dim Creator = Part(View, "thumbCreator")
-        If Creator Is Nothing Then Return
-        Creator.GetType().GetField("stopped", BindingFlags.NonPublic Or BindingFlags.Instance).SetValue(Creator, True)
-        For Turn = 1 To 20
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Next
+    Private Sub OpenDialogsInAnEmptyFolder()
+        Dim Config = GetType(Form).Assembly.GetType("System.Windows.Forms.MWFConfig")
+        Config.GetMethod("SetValue").Invoke(Nothing, {"FileDialog", "LastFolder", EmptyFolder})
     End Sub
 
     ''' <summary>
