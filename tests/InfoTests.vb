@@ -3,27 +3,18 @@ Imports System.IO
 
 Public Class InfoTests
 
-    <Fact>
-    Public Sub OziInfoShowsTheMapFile()
-        Dim MapFile = WriteLines(NewFolder() & "area.map", "OziExplorer Map Data File Version 2.2", "Area", "C:\maps\area.png")
-        Answer(MapFile)
-        Dim Window As New OziInfo
-        Window.Show()
-        Assert.Equal(MapFile, Part(Window, "FileValue").Text)
-        Assert.Equal(File.ReadAllText(MapFile), Part(Window, "GeoDataBox").Text)
-        Assert.True(Part(Window, "PrintItem").Enabled)
-        Window.Close()
-    End Sub
-
-    <Fact>
-    Public Sub JprInfoShowsTheJprFile()
-        Dim JprFile = WriteLines(NewFolder() & "area.jpr", "nm=area", "dm=wgs84")
-        Answer(JprFile)
-        Dim Window As New JprInfo
-        Window.Show()
-        Assert.Equal(File.ReadAllText(JprFile), Part(Window, "DataBox").Text)
-        Assert.True(Part(Window, "PrintItem").Enabled)
-        Window.Close()
+    <Theory>
+    <InlineData(GetType(OziInfo), "area.map", "GeoDataBox", "OziExplorer Map Data File Version 2.2|Area|C:\maps\area.png")>
+    <InlineData(GetType(JprInfo), "area.jpr", "DataBox", "nm=area|dm=wgs84")>
+    Public Sub TextInformationWindowsShowTheFile(Window As Type, Name As String, Box As String, Lines As String)
+        Dim FileName = WriteLines(NewFolder() & Name, Lines.Split("|"c))
+        Answer(FileName)
+        Dim Info As Form = Activator.CreateInstance(Window)
+        Info.Show()
+        Assert.Equal(FileName, Part(Info, "FileValue").Text)
+        Assert.Equal(File.ReadAllText(FileName), Part(Info, Box).Text)
+        Assert.True(Part(Info, "PrintItem").Enabled)
+        Info.Close()
     End Sub
 
     <Fact>
