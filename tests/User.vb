@@ -53,8 +53,8 @@ Public Module User
                 Button = Buttons.Last()
             End If
             Button.PerformClick()
+            OpenDialogsInAnEmptyFolder()
         Next
-        OpenDialogsInAnEmptyFolder()
     End Sub
 
     ''' <summary>
