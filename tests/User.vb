@@ -42,7 +42,7 @@ Public Module User
             Dim Buttons = Box.Controls.OfType(Of Button)()
             If Box.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
-            ElseIf Text <> "Cancel" Then
+            ElseIf Path.IsPathRooted(Text) Then
                 Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
                 Text = "Open"
             End If
