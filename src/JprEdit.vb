@@ -64,13 +64,16 @@ Public Class JprEdit
     Private Sub JprEdit_Closing(sender As Object, e As CancelEventArgs) Handles Me.Closing
 
         ' Closing runs on every way of closing the form, including the title-bar button, so the
-        ' start menu is always enabled again.
+        ' start menu is always enabled again and unsaved changes are always offered for saving.
+        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
         StartMenu.Enabled = True
 
     End Sub
 
     Private Sub SelectItem_Click(sender As Object, e As EventArgs) Handles SelectItem.Click
 
+        ' Unsaved changes are offered for saving before another file replaces them.
+        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
         ' Everything is cleared before the dialog, so after a cancel nothing is loaded and the
         ' empty box counts as unchanged.
         FileValue.Text = ""
@@ -112,8 +115,9 @@ Public Class JprEdit
     Private Sub SaveItem_Click(sender As Object, e As EventArgs) Handles SaveItem.Click
 
         ' The old file is copied to the backup before it is overwritten, so the .bak keeps the
-        ' content from before this save.
-        FileCopy(JprFile.LongName, BakFile.LongName)
+        ' content from before this save. After a retrieve the .jpr may be gone, so there is
+        ' nothing to copy.
+        If My.Computer.FileSystem.FileExists(JprFile.LongName) Then FileCopy(JprFile.LongName, BakFile.LongName)
         My.Computer.FileSystem.WriteAllText(JprFile.LongName, DataBox.Text, False)
         ' The saved text becomes the new baseline, so closing afterwards does not ask again.
         StartText = DataBox.Text
@@ -133,6 +137,7 @@ Public Class JprEdit
 
     Private Sub RetrieveItem_Click(sender As Object, e As EventArgs) Handles RetrieveItem.Click
 
+        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
 
         Dim BakFileDialog As New OpenFileDialog
 

@@ -44,6 +44,35 @@ Public Class ToolTests
     End Sub
 
     <Fact>
+    Public Sub JprEditOffersToSaveEditsBeforeTheyAreLost()
+        Dim Folder = NewFolder()
+        Dim JprFile = WriteLines(Folder & "area.jpr", "nm=area")
+        Answer(JprFile)
+        Dim Window As New JprEdit
+        Window.Show()
+
+        Part(Window, "DataBox").Text = "nm=selected"
+        Answer("Yes", JprFile)
+        Click(Window, "SelectItem")
+        Assert.Equal("The JPR-data aren't saved. Do you want to save them?", Messages.Single())
+        Assert.Equal("nm=selected", File.ReadAllText(JprFile))
+
+        ' a backup whose JPR-file is gone is saved as a new JPR-file
+        File.Delete(JprFile)
+        Part(Window, "DataBox").Text = "nm=dropped"
+        Answer("No", Folder & "area.bak")
+        Click(Window, "RetrieveItem")
+        Assert.Single(Messages)
+        Click(Window, "SaveItem")
+        Assert.Equal("nm=area" & EndLine, File.ReadAllText(JprFile))
+
+        Part(Window, "DataBox").Text = "nm=closed"
+        Answer("Yes")
+        Window.Close()
+        Assert.Equal("nm=closed", File.ReadAllText(JprFile))
+    End Sub
+
+    <Fact>
     Public Sub PagesBreakLinesAtASpaceOrCommaOrCutALongWord()
         Assert.Equal("alpha " & EndLine & "beta," & EndLine & "gamma" & EndLine & "abcdefgh" & EndLine & "ij" & EndLine,
                      ConvertToMaxLineSize("alpha beta,gamma" & EndLine & "abcdefghij", 8))
