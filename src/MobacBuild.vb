@@ -129,7 +129,7 @@ Public Class MobacBuild
         SelectGroup.Enabled = True
         GeoDataBox.Select()
         GeoDataBox.DeselectAll()
-        BuildItem.Enabled = True
+        BuildItem.Enabled = (GeoDataLineCount = 56)
         BuildItem.Select()
         PrintItem.Enabled = True
     End Sub

@@ -108,6 +108,7 @@ Public Class MapBuildTests
         Dim Window As New MobacBuild
         Window.Show()
         Assert.Equal("This MAP-file wasn't created with Mobac.", Messages.Single())
+        Assert.False(Part(Window, "BuildItem").Enabled)
         Window.Close()
     End Sub
 
