@@ -248,7 +248,7 @@ Public Class OziBuild
                 End If
             Next
             If VertexPointNoted <> ValidVertexPoints Then 'Check if all boundary points are calculated
-                ExtractDataBox.Text = ExtractDataBox.Text & ValidReferencePoints & "Amount of boundary points is inconclusive! No boundary can be constructed." & EndLine
+                ExtractDataBox.Text = ExtractDataBox.Text & "Amount of boundary points is inconclusive! No boundary can be constructed." & EndLine
             Else
                 ExtractDataBox.Text = ExtractDataBox.Text & "A boundary with " & VertexPointNoted & " points can be constructed." & EndLine
             End If
@@ -322,7 +322,7 @@ Public Class OziBuild
         JprData.zn = Trim(GeoDataLineField(14))
         If JprData.zn <> "" Then
             'Determine North or South zone
-            If CDbl(VertexPoint(1).lat) > 0 Then
+            If Val(VertexPoint(1).lat) > 0 Then
                 JprData.zn &= "t"
             Else
                 JprData.zn &= "j"
@@ -355,8 +355,8 @@ Public Class OziBuild
                                             "pp (central meridian) = " & JprData.pp & EndLine &
                                             "p1 (latitude of the origin) = " & JprData.p1 & EndLine &
                                             "p2 (Scalefactor) = " & JprData.p2 & EndLine &
-                                            "p3 (False Easting) = " & JprData.p3 & EndLine &
-                                            "p4 (False Northing) = " & JprData.p4 & EndLine
+                                            "p3 (False Northing) = " & JprData.p3 & EndLine &
+                                            "p4 (False Easting) = " & JprData.p4 & EndLine
                 If JprData.pp = "" Or JprData.p1 = "" Or JprData.p1 = "" _
                     Or JprData.p2 = "" Or JprData.p3 = "" Or JprData.p4 = "" Then
                     ExtractDataBox.Text = ExtractDataBox.Text & "The projection data are incomplete." & EndLine
@@ -381,8 +381,8 @@ Public Class OziBuild
                                             "pp (central meridian) = " & JprData.pp & EndLine &
                                             "p1 (latitude of the origin) = " & JprData.p1 & EndLine &
                                             "p2 (Scalefactor) = " & JprData.p2 & EndLine &
-                                            "p3 (False Easting) = " & JprData.p3 & EndLine &
-                                            "p4 (False Northing) = " & JprData.p4 & EndLine &
+                                            "p3 (False Northing) = " & JprData.p3 & EndLine &
+                                            "p4 (False Easting) = " & JprData.p4 & EndLine &
                                             "p5 (First standard parallel) = " & JprData.p5 & EndLine &
                                             "p6 (Second standard parallel) = " & JprData.p6 & EndLine
         End Select
@@ -467,7 +467,7 @@ Public Class OziBuild
         Content = Content & "sr=" & CStr(JprData.sr) & EndLine &
                             "sc=1:" & CStr(JprData.sc) & EndLine
         If JprData.it <> "png" Then
-            Content = Content & "You are advised to convert the image to PNG and edit this JPR file (it=png)." & EndLine
+            Content = Content & "//You are advised to convert the image to PNG and edit this JPR file (it=png)." & EndLine
         End If
         Content = Content & "it=" & JprData.it & EndLine
         ' Calibration is dropped only when both sets have fewer than 3 valid points.

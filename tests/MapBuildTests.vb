@@ -47,11 +47,14 @@ Public Class MapBuildTests
     <Fact>
     Public Sub OziMapWithoutBoundaryCalibratesWithReferencePoints()
         Dim Folder = NewFolder()
-        Dim MapFile = WriteLines(Folder & "area.map", MapLines("Area", "C:\maps\area.ozf2", "Transverse Mercator", ThreePoints, 2).ToArray())
-        Dim Jpr = Build(New OziBuild, MapFile)
+        Dim Lines = MapLines("Area", "C:\maps\area.ozf2", "Transverse Mercator", ThreePoints, 2)
+        Lines(Lines.IndexOf("Projection Setup,,,,,,,,,,")) = "Projection Setup,0,9,0.9996,500000,100,,,,,"
+        Dim Window As New OziBuild
+        Dim Jpr = Build(Window, WriteLines(Folder & "area.map", Lines.ToArray()))
 
         Assert.Contains("it=ozf2" & EndLine, Jpr)
-        Assert.Contains("pr=transverse mercator" & EndLine & "pp=" & EndLine, Jpr)
+        Assert.Contains("pr=transverse mercator" & EndLine & "pp=9" & EndLine & "p1=0" & EndLine & "p2=0.9996" & EndLine & "p3=100" & EndLine & "p4=500000" & EndLine, Jpr)
+        Assert.Contains("p3 (False Northing) = 100" & EndLine & "p4 (False Easting) = 500000" & EndLine, Part(Window, "ExtractDataBox").Text)
         Assert.Contains("rp3=-51.75,-5.25,400,300" & EndLine, Jpr)
         Assert.Contains("//The boundary couldn't established", Jpr)
         Assert.DoesNotContain("vp1=", Jpr)
@@ -60,8 +63,12 @@ Public Class MapBuildTests
     <Fact>
     Public Sub OziUtmZoneTakesTheHemisphereOfTheBoundary()
         Dim Points = ThreePoints.Select(Function(Point) Point.Replace("grid,   ,", "grid, 32,")).ToArray()
-        Dim MapFile = WriteLines(NewFolder() & "area.map", MapLines("Area", "C:\maps\area.png", "(UTM) Universal Transverse Mercator", Points, 4).ToArray())
-        Assert.Contains("pr=utm" & EndLine & "zn=32t" & EndLine, Build(New OziBuild, MapFile))
+        Dim Lines = MapLines("Area", "C:\maps\area.png", "(UTM) Universal Transverse Mercator", Points, 4)
+        Assert.Contains("pr=utm" & EndLine & "zn=32t" & EndLine, Build(New OziBuild, WriteLines(NewFolder() & "area.map", Lines.ToArray())))
+
+        ' a boundary point without coordinates gives no hemisphere, but the map still builds
+        Lines(Lines.IndexOf("MMPLL,1,   4.250000,  52.500000")) = "MMPLL,1,,"
+        Assert.Contains("pr=utm" & EndLine & "zn=32", Build(New OziBuild, WriteLines(NewFolder() & "area.map", Lines.ToArray())))
     End Sub
 
     <Fact>
