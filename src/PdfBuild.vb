@@ -807,7 +807,7 @@ Public Class PdfBuild
         c1 = (a ^ 2 + b ^ 2) ^ 0.5
         sin_hoek_alfa = b / c1
         alfa1 = Math.Asin(sin_hoek_alfa)
-        hoek_alfa = -alfa1
+        hoek_alfa = alfa1
 
         'Calculate angle alfa2
         For c = 1 To VertexPoint.Length - 1

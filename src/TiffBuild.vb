@@ -766,7 +766,7 @@ Public Class TiffBuild
         Dim deltaP As Double = (deltaX ^ 2 + deltaY ^ 2) ^ 0.5                                  'Calculate siede length image corner point P0-P1
         Dim SinA As Double = deltaY / deltaP                                                    'Determine Sin based on deltaP and deltaY
         Dim AsinA As Double = Math.Asin(SinA)                                                   'Angle P0-P1
-        Dim BsinA As Double = -AsinA                                                            'Angle P1-P0
+        Dim BsinA As Double = AsinA                                                             'Angle P0-P1, added back
         Dim PixelDistance As Double = JprData.ps                                                'PixelDistance (ps) should be defined 
         Dim i As Integer
         For i = 1 To VertexPoint.Length - 1

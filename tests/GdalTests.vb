@@ -13,8 +13,8 @@ Public Class GdalTests
         WriteLines(Folder & "grid.asc", "ncols 4", "nrows 3", "xllcorner 500000", "yllcorner 5700000", "cellsize 100", "1 2 3 4", "5 6 7 8", "9 10 11 12")
     End Sub
 
-    Private Function MakeMap(Name As String, Options As String) As String
-        Using Translate = Process.Start(New ProcessStartInfo("gdal_translate", "-q -ot Byte -a_srs EPSG:32632 " & Options & " grid.asc " & Name) With {.UseShellExecute = False, .WorkingDirectory = Folder})
+    Private Function MakeMap(Name As String, Options As String, Optional Source As String = "grid.asc") As String
+        Using Translate = Process.Start(New ProcessStartInfo("gdal_translate", "-q -ot Byte -a_srs EPSG:32632 " & Options & " " & Source & " " & Name) With {.UseShellExecute = False, .WorkingDirectory = Folder})
             Translate.WaitForExit()
         End Using
         Return Folder & Name
@@ -65,10 +65,17 @@ Public Class GdalTests
         Assert.Contains("pr=utm" & EndLine & "zn=05t" & EndLine, Jpr)
     End Sub
 
-    <Fact>
-    Public Sub CollarBoundaryComesFromTheNeatline()
-        Dim Map = MakeMap("area.pdf", "-of PDF -co ""NEATLINE=POLYGON ((500100 5700200,500100 5700100,500300 5700100,500300 5700200,500100 5700200))""")
-        Dim Jpr = Build(New PdfBuild, Map, "Yes", "Yes")
+    ''' <summary>
+    ''' The map turned by the angle whose cosine is 0.8, its top edge rising to the east.
+    ''' </summary>
+    <Theory>
+    <InlineData(GetType(PdfBuild), "area.pdf", "-of PDF -co", "Yes|Yes")>
+    <InlineData(GetType(TiffBuild), "area.tif", "-of GTiff -mo", "OK|Yes|Yes")>
+    Public Sub CollarBoundaryComesFromTheNeatlineOfATurnedMap(Window As Type, Name As String, Options As String, Replies As String)
+        File.WriteAllText(Folder & "turned.vrt", "<VRTDataset rasterXSize=""4"" rasterYSize=""3""><GeoTransform>500000, 80, 60, 5700300, 60, -80</GeoTransform>" &
+                          "<VRTRasterBand dataType=""Byte"" band=""1""><SimpleSource><SourceFilename>grid.asc</SourceFilename></SimpleSource></VRTRasterBand></VRTDataset>")
+        Dim Map = MakeMap(Name, Options & " ""NEATLINE=POLYGON ((500140 5700280,500200 5700200,500360 5700320,500300 5700400,500140 5700280))""", "turned.vrt")
+        Dim Jpr = Build(Activator.CreateInstance(Window), (Map & "|" & Replies).Split("|"c))
         Assert.EndsWith("vp1=1,1" & EndLine & "vp2=1,2" & EndLine & "vp3=3,2" & EndLine & "vp4=3,1" & EndLine, Jpr)
     End Sub
 
