@@ -50,7 +50,8 @@ Public Class ConvOzi
             MapFileValue.Text = Me.MapFile.LongName
             Dim SourceText As String = My.Computer.FileSystem.ReadAllText(Me.MapFile.LongName)
             Dim Strings() As String = Split(SourceText, Common.EndLine)
-            Dim Item As Common.FileNameStructure = Common.SplitFileName(Strings(2))
+            ' A file of fewer than three lines names no image, so it counts as naming no OZI-file.
+            Dim Item As Common.FileNameStructure = Common.SplitFileName(If(Strings.Length > 2, Strings(2), ""))
             If LCase(Microsoft.VisualBasic.Strings.Left(Item.Ext, 3)) <> "ozf" Then
                 ConvertItem.Enabled = False
                 MsgBox("Matching file " & Item.Name & " isn't an OZI-file!", vbOKOnly + vbExclamation, Common.AppName & " - Warning")
@@ -82,7 +83,8 @@ Public Class ConvOzi
         topB = Common.BatFile.LongName & " Gdal_Translate " & Common.C34 & Me.MapFile.LongName & Common.C34 & " " & Common.C34 & TargetFile.LongName & Common.C34
 
         Shell(topB, AppWinStyle.Hide, True)
-        CommentBox.Text = CommentBox.Text & "PNG-File (" & TargetFile.Name & ") from " & Me.SourceFile.Name & " was created." & Common.EndLine
+        ' Shell gives no exit status, so the PNG-file itself tells whether the translator succeeded.
+        CommentBox.Text = CommentBox.Text & "PNG-File (" & TargetFile.Name & ") from " & Me.SourceFile.Name & If(My.Computer.FileSystem.FileExists(TargetFile.LongName), " was created.", " wasn't created.") & Common.EndLine
         GdalVersion.Text = "Used GDAL version: " & Common.UsedGdal()
     End Sub
 End Class

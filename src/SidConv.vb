@@ -81,8 +81,9 @@ Public Class SidConv
         ' the translator has finished.
         Shell(parameter, AppWinStyle.NormalFocus, True)
 
+        ' Shell gives no exit status, so the PNG-file itself tells whether the translator succeeded.
         CommentBox.Text = CommentBox.Text & "PNG-File (" & TargetFile.Name & ") from " _
-            & SourceFile.Name & " was created." & Common.EndLine
+            & SourceFile.Name & If(My.Computer.FileSystem.FileExists(TargetFile.LongName), " was created.", " wasn't created.") & Common.EndLine
 
         GdalVersion.Text = "Used GDAL version: " & Common.UsedGdal()
 

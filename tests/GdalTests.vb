@@ -101,8 +101,14 @@ Public Class GdalTests
         Window.Show()
         Click(Window, "ConvertItem")
         Assert.Contains("PNG-File (area.png) from area.ozf2 was created.", Part(Window, "CommentBox").Text)
-        Window.Close()
         Assert.Equal(New Size(4, 3), Image.FromFile(Folder & "area.png").Size)
+
+        File.WriteAllText(Folder & "broken.ozf2", "no map")
+        Answer(WriteLines(Folder & "broken.map", MapBuildTests.MapLines("Broken", "C:\maps\broken.ozf2", "Mercator", MapBuildTests.ThreePoints, 4).ToArray()))
+        Click(Window, "SelectItem")
+        Click(Window, "ConvertItem")
+        Assert.EndsWith("PNG-File (broken.png) from broken.ozf2 wasn't created." & EndLine, Part(Window, "CommentBox").Text)
+        Window.Close()
     End Sub
 
     <Fact>
@@ -111,8 +117,14 @@ Public Class GdalTests
         Dim Window As New SidConv
         Window.Show()
         Click(Window, "ConvertItem")
-        Window.Close()
         Assert.Equal(New Size(4, 3), Image.FromFile(Folder & "area.png").Size)
+
+        File.WriteAllText(Folder & "broken.sid", "no map")
+        Answer(Folder & "broken.sid")
+        Click(Window, "SelectItem")
+        Click(Window, "ConvertItem")
+        Assert.EndsWith("PNG-File (broken.png) from broken.sid wasn't created." & EndLine, Part(Window, "CommentBox").Text)
+        Window.Close()
     End Sub
 
 End Class
