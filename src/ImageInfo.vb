@@ -24,6 +24,8 @@ Public Class ImageInfo
         SelectItem_Click(sender, e)
     End Sub
     Private Sub ImageInfo_Closing(ByVal sender As Object, ByVal e As System.ComponentModel.CancelEventArgs) Handles MyBase.Closing
+        ImageBox.Image = Nothing
+        If MapImage IsNot Nothing Then MapImage.Dispose()
         My.Forms.StartMenu.Enabled = True
     End Sub
 
@@ -41,6 +43,8 @@ Public Class ImageInfo
         ColorDepthValue.Text = ""
         FileSizeValue.Text = ""
         ImageBox.Image = My.Resources.nofile
+        ' The image shown before is let go, so its file is no longer held open.
+        If MapImage IsNot Nothing Then MapImage.Dispose()
 
         With OpenDialog
             .Filter = "Graphics (*.png,*.tif)|*.png; *.tif; *.tiff|PNG-Files (*.png)|*.png|TIFF-files (*.tif)|*.tif; *.tiff"
