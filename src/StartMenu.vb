@@ -288,7 +288,11 @@ Public Class StartMenu
             Dim PageCount As Integer = NumberOfPages
             PagePointer = 0
             ' Inclusive bound: with NumberOfPages = 2, pages 0, 1 and 2 are printed and labelled
-            ' "page 0" to "page 2".
+            ' "page 0" to "page 2". A range chosen in the dialog counts by these labels.
+            If SelectPrinter.PrinterSettings.PrintRange = PrintRange.SomePages Then
+                PagePointer = SelectPrinter.PrinterSettings.FromPage
+                PageCount = Math.Min(SelectPrinter.PrinterSettings.ToPage, NumberOfPages)
+            End If
             While PagePointer <= PageCount
                 ContentString = PageToPrint(PagePointer) & Common.EndLine & "page " & CStr(PagePointer) & Common.EndLine
                 ' Copied on every pass so that each job goes to the printer and settings chosen in

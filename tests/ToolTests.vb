@@ -1,3 +1,4 @@
+Imports System.Drawing.Printing
 Imports System.IO
 
 Public Class ToolTests
@@ -70,6 +71,24 @@ Public Class ToolTests
         Answer("Yes")
         Window.Close()
         Assert.Equal("nm=closed", File.ReadAllText(JprFile))
+    End Sub
+
+    <Fact>
+    Public Sub PrintingKeepsToThePagesChosenInTheDialog()
+        Dim Start As New StartMenu
+        Start.Show()
+        Dim Printed As New List(Of String)
+        AddHandler CType(Part(Start, "PrintString"), PrintDocument).BeginPrint,
+            Sub(sender, e)
+                Printed.Add(Part(Start, "ContentString"))
+                e.Cancel = True
+            End Sub
+        Answer("Pages 1 to 2")
+
+        ' 200 lines make the pages 0 to 3 of 55 lines each
+        Start.PrintContent(String.Join(EndLine, Enumerable.Range(0, 200)), Start.Font, False)
+        Assert.Equal({"page 1", "page 2"}, Printed.Select(Function(Page) Split(Page, EndLine).Reverse().ElementAt(1)))
+        Start.Close()
     End Sub
 
     <Fact>

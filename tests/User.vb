@@ -19,8 +19,9 @@ Public Module User
     Public ReadOnly Messages As New List(Of String)
 
     ''' <summary>
-    ''' Queues the replies: a path for a file dialog, or a button's text (Yes, No, OK, Cancel) for a
-    ''' file dialog or message box. A timer on the calling thread gives them while the box is open.
+    ''' Queues the replies: a path for a file dialog, "Pages 1 to 2" for a print dialog, or a button's
+    ''' text (Yes, No, OK, Cancel) for any of them or a message box. A timer on the calling thread
+    ''' gives them while the box is open.
     ''' </summary>
     Public Sub Answer(ParamArray Texts As String())
         Replies.Clear()
@@ -42,6 +43,13 @@ Public Module User
             Dim Buttons = Box.Controls.OfType(Of Button)()
             If Box.GetType().Name = "MessageBoxForm" Then
                 Messages.Add(CStr(Box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(Box)))
+            ElseIf Text.StartsWith("Pages ") Then
+                ' A print dialog's reply "Pages 1 to 2" chooses that range.
+                Dim Range = Box.Controls.OfType(Of GroupBox).Single(Function(g) g.Text = "Print range")
+                Range.Controls.OfType(Of RadioButton).Single(Function(r) r.Text = "Pa&ges").Checked = True
+                Range.Controls.OfType(Of TextBox).First().Text = Text.Split(" "c)(1)
+                Range.Controls.OfType(Of TextBox).Last().Text = Text.Split(" "c)(3)
+                Text = "OK"
             ElseIf Path.IsPathRooted(Text) Then
                 Box.Controls.OfType(Of ComboBox).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = Text
                 Text = "Open"
