@@ -41,17 +41,8 @@ Public Class ToolTests
         Click(Window, "SaveItem")
         Assert.Equal("nm=area" & EndLine, File.ReadAllText(JprFile))
         Assert.Equal("nm=edited", File.ReadAllText(Folder & "area.bak"))
-        Window.Close()
-    End Sub
 
-    <Fact>
-    Public Sub JprEditOffersToSaveEditsBeforeTheyAreLost()
-        Dim Folder = NewFolder()
-        Dim JprFile = WriteLines(Folder & "area.jpr", "nm=area")
-        Answer(JprFile)
-        Dim Window As New JprEdit
-        Window.Show()
-
+        ' edits are offered for saving before another file or a close drops them
         Part(Window, "DataBox").Text = "nm=selected"
         Answer("Yes", JprFile)
         Click(Window, "SelectItem")
