@@ -65,7 +65,7 @@ Public Class JprEdit
 
         ' Closing runs on every way of closing the form, including the title-bar button, so the
         ' start menu is always enabled again and unsaved changes are always offered for saving.
-        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
+        Call OfferToSave(sender, e)
         StartMenu.Enabled = True
 
     End Sub
@@ -73,7 +73,7 @@ Public Class JprEdit
     Private Sub SelectItem_Click(sender As Object, e As EventArgs) Handles SelectItem.Click
 
         ' Unsaved changes are offered for saving before another file replaces them.
-        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
+        Call OfferToSave(sender, e)
         ' Everything is cleared before the dialog, so after a cancel nothing is loaded and the
         ' empty box counts as unchanged.
         FileValue.Text = ""
@@ -112,6 +112,12 @@ Public Class JprEdit
 
     End Sub
 
+    Private Sub OfferToSave(sender As Object, e As EventArgs)
+
+        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
+
+    End Sub
+
     Private Sub SaveItem_Click(sender As Object, e As EventArgs) Handles SaveItem.Click
 
         ' The old file is copied to the backup before it is overwritten, so the .bak keeps the
@@ -137,7 +143,7 @@ Public Class JprEdit
 
     Private Sub RetrieveItem_Click(sender As Object, e As EventArgs) Handles RetrieveItem.Click
 
-        If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
+        Call OfferToSave(sender, e)
 
         Dim BakFileDialog As New OpenFileDialog
 
