@@ -34,7 +34,7 @@ Partial Class SidConv
         Me.CommentLabel = New System.Windows.Forms.Label()
         Me.CommentBox = New System.Windows.Forms.TextBox()
         Me.SourceFileValue = New System.Windows.Forms.Label()
-        Me.SourtceFileLabel = New System.Windows.Forms.Label()
+        Me.SourceFileLabel = New System.Windows.Forms.Label()
         Me.TopStrip.SuspendLayout()
         Me.BottomStrip.SuspendLayout()
         Me.SuspendLayout()
@@ -136,15 +136,15 @@ Partial Class SidConv
         Me.SourceFileValue.Size = New System.Drawing.Size(786, 20)
         Me.SourceFileValue.TabIndex = 22
         '
-        'SourtceFileLabel
+        'SourceFileLabel
         '
-        Me.SourtceFileLabel.AutoSize = True
-        Me.SourtceFileLabel.BackColor = System.Drawing.Color.Transparent
-        Me.SourtceFileLabel.Location = New System.Drawing.Point(14, 40)
-        Me.SourtceFileLabel.Name = "SourtceFileLabel"
-        Me.SourtceFileLabel.Size = New System.Drawing.Size(103, 16)
-        Me.SourtceFileLabel.TabIndex = 21
-        Me.SourtceFileLabel.Text = "MrSID-file name"
+        Me.SourceFileLabel.AutoSize = True
+        Me.SourceFileLabel.BackColor = System.Drawing.Color.Transparent
+        Me.SourceFileLabel.Location = New System.Drawing.Point(14, 40)
+        Me.SourceFileLabel.Name = "SourceFileLabel"
+        Me.SourceFileLabel.Size = New System.Drawing.Size(103, 16)
+        Me.SourceFileLabel.TabIndex = 21
+        Me.SourceFileLabel.Text = "MrSID-file name"
         '
         'SidConv
         '
@@ -157,7 +157,7 @@ Partial Class SidConv
         Me.Controls.Add(Me.CommentLabel)
         Me.Controls.Add(Me.CommentBox)
         Me.Controls.Add(Me.SourceFileValue)
-        Me.Controls.Add(Me.SourtceFileLabel)
+        Me.Controls.Add(Me.SourceFileLabel)
         Me.Controls.Add(Me.BottomStrip)
         Me.Controls.Add(Me.TopStrip)
         Me.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
@@ -184,5 +184,5 @@ Partial Class SidConv
     Friend WithEvents CommentLabel As Label
     Friend WithEvents CommentBox As TextBox
     Friend WithEvents SourceFileValue As Label
-    Friend WithEvents SourtceFileLabel As Label
+    Friend WithEvents SourceFileLabel As Label
 End Class
