@@ -79,10 +79,10 @@ Public Class ConvOzi
         End If
     End Sub
     Private Sub ConvertItem_Click(sender As Object, e As EventArgs) Handles ConvertItem.Click
-        Dim topB As String
-        topB = Common.BatFile.LongName & " Gdal_Translate " & Common.C34 & Me.MapFile.LongName & Common.C34 & " " & Common.C34 & TargetFile.LongName & Common.C34
+        Dim ShellCommand As String
+        ShellCommand = Common.BatFile.LongName & " Gdal_Translate " & Common.C34 & Me.MapFile.LongName & Common.C34 & " " & Common.C34 & TargetFile.LongName & Common.C34
 
-        Shell(topB, AppWinStyle.Hide, True)
+        Shell(ShellCommand, AppWinStyle.Hide, True)
         ' Shell gives no exit status, so the PNG-file itself tells whether the translator succeeded.
         CommentBox.Text = CommentBox.Text & "PNG-File (" & TargetFile.Name & ") from " & Me.SourceFile.Name & If(My.Computer.FileSystem.FileExists(TargetFile.LongName), " was created.", " wasn't created.") & Common.EndLine
         GdalVersion.Text = "Used GDAL version: " & Common.UsedGdal()

@@ -70,16 +70,16 @@ Public Class SidConv
 
     Private Sub ConvertItem_Click(sender As Object, e As EventArgs) Handles ConvertItem.Click
 
-        Dim parameter As String
+        Dim ShellCommand As String
 
         ' -ot byte makes gdal_translate write 8-bit bands.
-        parameter = Common.BatFile.LongName _
+        ShellCommand = Common.BatFile.LongName _
             & " Gdal_Translate -ot byte " _
             & Common.C34 & SourceFile.LongName & Common.C34 & " " _
             & Common.C34 & TargetFile.LongName & Common.C34
         ' Waits for the batch file to exit, so the note and GDAL version below appear only after
         ' the translator has finished.
-        Shell(parameter, AppWinStyle.NormalFocus, True)
+        Shell(ShellCommand, AppWinStyle.NormalFocus, True)
 
         ' Shell gives no exit status, so the PNG-file itself tells whether the translator succeeded.
         CommentBox.Text = CommentBox.Text & "PNG-File (" & TargetFile.Name & ") from " _
