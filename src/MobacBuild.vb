@@ -72,7 +72,6 @@ Public Class MobacBuild
     Private Sub SelectItem_Click(sender As Object, e As EventArgs) Handles SelectItem.Click
         ' Open file from disk with geodata which has to be interpreted
         Dim MapFileObject As New OpenFileDialog()
-        Dim IsOk As Integer
         FileValue.Text = ""
         GeoDataBox.Text = ""
         JprDataBox.Text = ""

@@ -138,7 +138,6 @@ Public Class OziBuild
     End Sub
     Private Sub ExtractItem_Click(sender As Object, e As EventArgs) Handles ExtractItem.Click
         Dim Counter As Integer
-        Dim GeoLine As String
         Dim ImageFileExt As String
         'Test whether the file was made with OziExplorer
         If InStr(GeoData, "OziExplorer") = 0 Then
