@@ -356,7 +356,7 @@ Public Class OziBuild
                                             "p2 (Scalefactor) = " & JprData.p2 & EndLine &
                                             "p3 (False Northing) = " & JprData.p3 & EndLine &
                                             "p4 (False Easting) = " & JprData.p4 & EndLine
-                If JprData.pp = "" Or JprData.p1 = "" Or JprData.p1 = "" _
+                If JprData.pp = "" Or JprData.p1 = "" _
                     Or JprData.p2 = "" Or JprData.p3 = "" Or JprData.p4 = "" Then
                     ExtractDataBox.Text = ExtractDataBox.Text & "The projection data are incomplete." & EndLine
                 End If

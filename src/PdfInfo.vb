@@ -15,7 +15,6 @@ Public Class PdfInfo
         ToolTip.SetToolTip(GeoDataBox, "Calibration information (WKT) in GeoPDF-file.")
         Me.Text = AppName & " - GeoPDF-file information"
         StartMenu.Enabled = False
-        StartMenu.Enabled = False
         PrintItem.Enabled = False
         ' This opens the file dialog as soon as the window loads. If it is cancelled, the window
         ' stays open with printing disabled.

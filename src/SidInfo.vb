@@ -20,7 +20,6 @@ Public Class SidInfo
         PrintItem.Enabled = False
         ' Opens the file dialog straight away when the form loads.
         SelectItem_Click(sender, e)
-        Return
     End Sub
 
     Private Sub CloseItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CloseItem.Click

@@ -49,8 +49,6 @@ Public Class StartMenu
         Me.Map2JprItem.Enabled = True
         Me.Mobac2JprItem.Enabled = True
         Me.InfoJprItem.Enabled = True
-        Me.InfoPdfItem.Enabled = False
-        Me.InfoTifItem.Enabled = False
         Me.Pdf2JprItem.Enabled = False
         Me.Tiff2JprItem.Enabled = False
         Me.ConvOziItem.Enabled = False
