@@ -190,8 +190,8 @@ Public Class PdfBuild
         Dim GeoDataStrings() As String
         Dim i, j As Integer
         Dim SizeString As String
-        Dim ji As String
-        Dim st, klm As Integer
+        Dim ZoneString As String
+        Dim Position, MeterAxes As Integer
         Dim xdpi, ydpi As Single
         Dim Answer As Integer
 
@@ -313,27 +313,27 @@ Public Class PdfBuild
             ' Takes the text between the first "[" and the first comma, lowercased, e.g.
             ' CS[Cartesian,2] gives "cartesian".
             If InStr(GeoDataStrings(i), "CS[") > 0 Then
-                st = InStr(GeoDataStrings(i), "[")
-                JprData.gs = Strings.Right(GeoDataStrings(i), Len(GeoDataStrings(i)) - st)
-                st = InStr(JprData.gs, ",")
-                JprData.gs = LCase(Strings.Left(JprData.gs, st - 1))
+                Position = InStr(GeoDataStrings(i), "[")
+                JprData.gs = Strings.Right(GeoDataStrings(i), Len(GeoDataStrings(i)) - Position)
+                Position = InStr(JprData.gs, ",")
+                JprData.gs = LCase(Strings.Left(JprData.gs, Position - 1))
                 ExtractDataBox.Text = ExtractDataBox.Text + "coordinate system = " & JprData.gs & " (not a jpr variable)" & EndLine
             End If
         Next
 
         If JprData.gs = "cartesian" Then
-            klm = 0
+            MeterAxes = 0
             For i = BlockArray(2).FirstLine To BlockArray(2).LastLine
                 ' The line after each ORDER line names the axis unit. Both axes must contain "met"
                 ' before the unit counts as meter.
                 If (InStr(GeoDataStrings(i), "ORDER[1]") > 0) And (InStr(LCase(GeoDataStrings(i + 1)), "met") > 0) Then
-                    klm = klm + 1
+                    MeterAxes = MeterAxes + 1
                 End If
                 If (InStr(GeoDataStrings(i), "ORDER[2]") > 0) And (InStr(LCase(GeoDataStrings(i + 1)), "met") > 0) Then
-                    klm = klm + 1
+                    MeterAxes = MeterAxes + 1
                 End If
             Next
-            If klm = 2 Then
+            If MeterAxes = 2 Then
                 JprData.gu = "meter"
                 ExtractDataBox.Text = ExtractDataBox.Text + "coordinate system unit = " & JprData.gu & " (not a jpr variable)" & EndLine
             End If
@@ -347,13 +347,13 @@ Public Class PdfBuild
                     ' of 4000 and a height of 3000. Val ignores the leading space.
                     SizeString = Strings.Right(GeoDataStrings(i), Len(GeoDataStrings(i)) - 7)
                     Dim SizeStrings = Split(SizeString, ",")
-                    ImageWidth = CLng(Val(SizeStrings(0)))
-                    ImageHeight = CLng(Val(SizeStrings(1)))
+                    ImageWidth = Val(SizeStrings(0))
+                    ImageHeight = Val(SizeStrings(1))
                 End If
             Next
         Else
-            ImageWidth = CLng(ImageData.PixelSizeX)
-            ImageHeight = CLng(ImageData.PixelSizeY)
+            ImageWidth = ImageData.PixelSizeX
+            ImageHeight = ImageData.PixelSizeY
         End If
 
         ExtractDataBox.Text = ExtractDataBox.Text + "image width = " & ImageWidth & " (not a jpr variable)" & EndLine
@@ -371,7 +371,7 @@ Public Class PdfBuild
         ReferencePoint(4).y = ImageHeight   ' string
 
         ' Half sizes can have a fraction. The decimal comma of some locales is replaced by a dot.
-        ReferencePoint(5).x = CommaToDot(CStr((ImageWidth * 0.5)))
+        ReferencePoint(5).x = CommaToDot(CStr(ImageWidth * 0.5))
         ReferencePoint(5).y = CommaToDot(CStr(ImageHeight * 0.5))
 
         For i = BlockArray(7).FirstLine To BlockArray(7).LastLine
@@ -383,8 +383,8 @@ Public Class PdfBuild
                 Dim LatLon1 = Split(LeftUpper(1), ",")
                 Dim EastNorth1 = Split(LeftUpper(0), "(")
                 Dim EastNNorth1 = Split(EastNorth1(1), ",")
-                ReferencePoint(1).lon = (CommaToDot(CvtLatLonStr(LatLon1(0))))
-                ReferencePoint(1).lat = (CommaToDot(CvtLatLonStr(Mid(LatLon1(1), 1, Len(LatLon1(1)) - 1))))
+                ReferencePoint(1).lon = CommaToDot(CvtLatLonStr(LatLon1(0)))
+                ReferencePoint(1).lat = CommaToDot(CvtLatLonStr(Mid(LatLon1(1), 1, Len(LatLon1(1)) - 1)))
                 ReferencePoint(1).east = Trim(EastNNorth1(0))
                 ReferencePoint(1).north = Trim(EastNNorth1(1))
             End If
@@ -403,8 +403,8 @@ Public Class PdfBuild
                 Dim LatLon3 = Split(RightLower(1), ",")
                 Dim EastNorth3 = Split(RightLower(0), "(")
                 Dim EastNNorth3 = Split(EastNorth3(1), ",")
-                ReferencePoint(3).lon = (CommaToDot(CvtLatLonStr(LatLon3(0))))
-                ReferencePoint(3).lat = (CommaToDot(CvtLatLonStr(Mid(LatLon3(1), 1, Len(LatLon3(1)) - 1))))
+                ReferencePoint(3).lon = CommaToDot(CvtLatLonStr(LatLon3(0)))
+                ReferencePoint(3).lat = CommaToDot(CvtLatLonStr(Mid(LatLon3(1), 1, Len(LatLon3(1)) - 1)))
                 ReferencePoint(3).east = Trim(EastNNorth3(0))
                 ReferencePoint(3).north = Trim(EastNNorth3(1))
             End If
@@ -413,8 +413,8 @@ Public Class PdfBuild
                 Dim LatLon4 = Split(LeftLower(1), ",")
                 Dim EastNorth4 = Split(LeftLower(0), "(")
                 Dim EastNNorth4 = Split(EastNorth4(1), ",")
-                ReferencePoint(4).lon = (CommaToDot(CvtLatLonStr(LatLon4(0))))
-                ReferencePoint(4).lat = (CommaToDot(CvtLatLonStr(Mid(LatLon4(1), 1, Len(LatLon4(1)) - 1))))
+                ReferencePoint(4).lon = CommaToDot(CvtLatLonStr(LatLon4(0)))
+                ReferencePoint(4).lat = CommaToDot(CvtLatLonStr(Mid(LatLon4(1), 1, Len(LatLon4(1)) - 1)))
                 ReferencePoint(4).east = Trim(EastNNorth4(0))
                 ReferencePoint(4).north = Trim(EastNNorth4(1))
             End If
@@ -431,12 +431,12 @@ Public Class PdfBuild
         Next
 
         For i = 1 To 5
-            ExtractDataBox.Text = ExtractDataBox.Text + "rp" + CStr(i) + " (Reference point " & CStr(i) & ") = " & CStr(ReferencePoint(i).lat) & ", " & CStr(ReferencePoint(i).lon) & ", " & CStr(ReferencePoint(i).x) & ", " & CStr(ReferencePoint(i).y) & EndLine
+            ExtractDataBox.Text = ExtractDataBox.Text + "rp" + CStr(i) + " (Reference point " & CStr(i) & ") = " & ReferencePoint(i).lat & ", " & ReferencePoint(i).lon & ", " & ReferencePoint(i).x & ", " & ReferencePoint(i).y & EndLine
         Next
 
         If JprData.gs = "cartesian" Then
             JprData.ps = PixelSize(ReferencePoint(1), ReferencePoint(2), ReferencePoint(3), ReferencePoint(4))
-            ExtractDataBox.Text = ExtractDataBox.Text + "pixel size (in CS units) = " & CStr(CommaToDot(CStr(System.Math.Round(JprData.ps, 5)))) & " (not a jpr variable)" & EndLine
+            ExtractDataBox.Text = ExtractDataBox.Text + "pixel size (in CS units) = " & CommaToDot(CStr(System.Math.Round(JprData.ps, 5))) & " (not a jpr variable)" & EndLine
         End If
 
         ' The default button is No. With no collar, the boundary is simply the image outline.
@@ -461,7 +461,7 @@ Public Class PdfBuild
                     Call SplitNeatLine()
                     Call NeatToVertex()
                     For i = 1 To VertexPoint.Length - 1
-                        ExtractDataBox.Text = ExtractDataBox.Text + "vp" + CStr(i) + " (Boundary point " & CStr(i) & ") = " & CStr(VertexPoint(i).x) & ", " & CStr(VertexPoint(i).y) & EndLine
+                        ExtractDataBox.Text = ExtractDataBox.Text + "vp" + CStr(i) + " (Boundary point " & CStr(i) & ") = " & VertexPoint(i).x & ", " & VertexPoint(i).y & EndLine
                     Next
                 Else
                     ExtractDataBox.Text = ExtractDataBox.Text & "Boundary was constructed based on image outline." & EndLine
@@ -508,7 +508,7 @@ Public Class PdfBuild
             ' ds is only set for a metric cartesian system. BuildItem and BuildJprContent rely on
             ' ds > 0 to enable DpiBox and to write sr and sc.
             JprData.ds = JprData.ps
-            ExtractDataBox.Text = ExtractDataBox.Text + "pixel size (in meter) = " & CStr(CommaToDot(CStr(System.Math.Round(JprData.ds, 5)))) & " (not a jpr variable)" & EndLine
+            ExtractDataBox.Text = ExtractDataBox.Text + "pixel size (in meter) = " & CommaToDot(CStr(System.Math.Round(JprData.ds, 5))) & " (not a jpr variable)" & EndLine
         Else
             JprData.ds = 0
         End If
@@ -531,47 +531,47 @@ Public Class PdfBuild
             End If
 
             If InStr(GeoDataStrings(i), "Longitude of natural origin") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
+                Position = InStr(GeoDataStrings(i), ",")
                 ' The value sits between the first comma and the last character, which is the
                 ' trailing comma. So PARAMETER["False easting",500000, yields 500000. The same cut
                 ' is used for p1 to p6.
-                JprData.pp = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                JprData.pp = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "pp (central meridian/Longitude of origin) = " & JprData.pp & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "Latitude of natural origin") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p1 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p1 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p1 (Latitude of origin) = " & JprData.p1 & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "Scale factor at natural origin") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p2 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p2 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p2 (scale factor at origin) = " & JprData.p2 & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "False northing") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p3 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p3 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p3 (false northing) = " & JprData.p3 & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "False easting") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p4 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p4 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p4 (false easting) = " & JprData.p4 & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "Latitude of 1st standard parallel") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p5 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p5 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p5 (standard parallel 1) = " & JprData.p5 & EndLine
             End If
 
             If InStr(GeoDataStrings(i), "Latitude of 2nd standard parallel") > 0 Then
-                st = InStr(GeoDataStrings(i), ",")
-                JprData.p6 = Mid(GeoDataStrings(i), st + 1, Len(GeoDataStrings(i)) - st - 1)
+                Position = InStr(GeoDataStrings(i), ",")
+                JprData.p6 = Mid(GeoDataStrings(i), Position + 1, Len(GeoDataStrings(i)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text + "p6 (standard parallel 2) = " & JprData.p6 & EndLine
             End If
 
@@ -580,14 +580,14 @@ Public Class PdfBuild
             ' The third character gives the hemisphere, and N becomes suffix t, S becomes j.
             ' Without a letter, the sign of the centre latitude decides.
             If InStr(GeoDataStrings(i), "UTM zone") > 0 And InStr(GeoDataStrings(i), "CONVERSION") > 0 Then
-                st = InStr(GeoDataStrings(i), "UTM zone")
-                ji = Mid(GeoDataStrings(i), st + 8, 4)
-                If Strings.Right(ji, 1) = Chr(34) Then
-                    ji = "0" & Mid(ji, 2, 2)
+                Position = InStr(GeoDataStrings(i), "UTM zone")
+                ZoneString = Mid(GeoDataStrings(i), Position + 8, 4)
+                If Strings.Right(ZoneString, 1) = C34 Then
+                    ZoneString = "0" & Mid(ZoneString, 2, 2)
                 Else
-                    ji = Trim(ji)
+                    ZoneString = Trim(ZoneString)
                 End If
-                JprData.zn = ji
+                JprData.zn = ZoneString
                 Dim zoneHemisphere As String = Mid(JprData.zn, 3, 1)
                 Select Case zoneHemisphere
                     Case "N", "n"
@@ -718,7 +718,7 @@ Public Class PdfBuild
         Next
 
         For i = 1 To VertexPoint.Length - 1
-            JprDataString = JprDataString & "vp" & CStr(i) & "=" & CStr(VertexPoint(i).x) & "," & CStr(VertexPoint(i).y) & EndLine
+            JprDataString = JprDataString & "vp" & CStr(i) & "=" & VertexPoint(i).x & "," & VertexPoint(i).y & EndLine
         Next
 
         Return JprDataString
@@ -745,17 +745,17 @@ Public Class PdfBuild
     ''' remains.
     ''' </summary>
     Private Sub ClearData()
-        Dim treis As Integer
+        Dim i As Integer
 
         JprData = ClearJprData()
         ResData = ClearResolution()
 
-        For treis = 1 To 5
-            ReferencePoint(treis) = ClearCoordinate()
+        For i = 1 To 5
+            ReferencePoint(i) = ClearCoordinate()
         Next
 
-        For treis = 1 To VertexAmount
-            VertexPoint(treis) = ClearCoordinate()
+        For i = 1 To VertexAmount
+            VertexPoint(i) = ClearCoordinate()
         Next
 
         ' Resets the boundary to four points after a neatline may have changed its size. The
@@ -882,7 +882,7 @@ Public Class PdfBuild
     Private Sub RpToVp()
         For i = 1 To VertexAmount
             VertexPoint(i) = ReferencePoint(i)
-            ExtractDataBox.Text = ExtractDataBox.Text + "vp" + CStr(i) + " (Vertex point " & CStr(i) & ") = " & CommaToDot(CStr(VertexPoint(i).x)) & ", " & CommaToDot(CStr(VertexPoint(i).y)) & EndLine
+            ExtractDataBox.Text = ExtractDataBox.Text + "vp" + CStr(i) + " (Vertex point " & CStr(i) & ") = " & CommaToDot(VertexPoint(i).x) & ", " & CommaToDot(VertexPoint(i).y) & EndLine
         Next
 
     End Sub
