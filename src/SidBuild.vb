@@ -164,12 +164,8 @@ Public Class SidBuild
         FileSearchName = SourceFile.Path & SourceFile.ShortName & ".tiff"
         If My.Computer.FileSystem.FileExists(FileSearchName) Then ImageFile = SplitFileName(FileSearchName)
 
-        Dim TestString As String = "Coordinate System is:"
-        Dim TestInteger As Integer
-        TestInteger = InStr(GeoData, TestString)
-
         ' Without this line nothing can be extracted, so Extract stays disabled.
-        If TestInteger = 0 Then
+        If InStr(GeoData, "Coordinate System is:") = 0 Then
             MsgBox("The MrSID-file doesn't contain geographic data!",
                vbExclamation, AppName & " - Warning")
             ExtractItem.Enabled = False
@@ -202,8 +198,8 @@ Public Class SidBuild
 
         Dim BlockData(10) As BlockStructure
 
-        Dim PlaceholderInteger As Integer
-        Dim PlaceholderString As String
+        Dim Position, MeterAxes As Integer
+        Dim SizeString, ZoneString As String
         Dim YesOrNo As Integer
 
         'Create a list of usable lines from the WKT text in variable 'GeoData'
@@ -355,11 +351,11 @@ Public Class SidBuild
             ' "cartesian" up to the comma. The last such line in block 2 wins.
             If InStr(DataList(IndexCnt), "CS[") > 0 Then
                 'Extract coordinatesystem (gs)
-                PlaceholderInteger = InStr(DataList(IndexCnt), "[")
+                Position = InStr(DataList(IndexCnt), "[")
                 JprData.gs = Microsoft.VisualBasic.Right(DataList(IndexCnt),
-                    Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger)
-                PlaceholderInteger = InStr(JprData.gs, ",")
-                JprData.gs = LCase(Microsoft.VisualBasic.Left(JprData.gs, PlaceholderInteger - 1))
+                    Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position)
+                Position = InStr(JprData.gs, ",")
+                JprData.gs = LCase(Microsoft.VisualBasic.Left(JprData.gs, Position - 1))
                 ExtractDataBox.Text = ExtractDataBox.Text & "coordinate system = " & JprData.gs & " (not a jpr variable)" & EndLine
             End If
         Next
@@ -367,20 +363,20 @@ Public Class SidBuild
         'Cartesian
         If JprData.gs = "cartesian" Then
             'Extract Cartesian units (gu)
-            PlaceholderInteger = 0
+            MeterAxes = 0
             For IndexCnt = BlockData(2).FirstLine To BlockData(2).LastLine
                 ' Counts each axis whose unit line follows its ORDER line and mentions "met". Both
                 ' axes must match for the unit to count as meters.
                 If InStr(DataList(IndexCnt), "ORDER[1]") > 0 And
                 InStr(LCase(DataList(IndexCnt + 1)), "met") > 0 Then
-                    PlaceholderInteger = PlaceholderInteger + 1
+                    MeterAxes = MeterAxes + 1
                 End If
                 If InStr(DataList(IndexCnt), "ORDER[2]") > 0 And
                 InStr(LCase(DataList(IndexCnt + 1)), "met") > 0 Then
-                    PlaceholderInteger = PlaceholderInteger + 1
+                    MeterAxes = MeterAxes + 1
                 End If
             Next
-            If PlaceholderInteger = 2 Then
+            If MeterAxes = 2 Then
                 JprData.gu = "meter"
                 ExtractDataBox.Text = ExtractDataBox.Text & "coordinate system unit = " & JprData.gu & " (not a jpr variable)" & EndLine
             End If
@@ -391,9 +387,9 @@ Public Class SidBuild
             If InStr(DataList(IndexCnt), "Size is") > 0 Then
                 'Extract image width/height from text
                 'This information is USUALLY in the extracted WKT data (TIF/PNG can't be open in for example WORD)
-                PlaceholderString = Microsoft.VisualBasic.Right(DataList(IndexCnt),
+                SizeString = Microsoft.VisualBasic.Right(DataList(IndexCnt),
                     Microsoft.VisualBasic.Len(DataList(IndexCnt)) - 7)
-                Dim SplitArray() As String = Split(PlaceholderString, ",")
+                Dim SplitArray() As String = Split(SizeString, ",")
                 ImageWidth = Val(SplitArray(0))
                 ImageHeight = Val(SplitArray(1))
             End If
@@ -584,56 +580,56 @@ Public Class SidBuild
             ' every parameter below. Each line must end with that comma, and the values stay text.
             If InStr(DataList(IndexCnt), "Longitude of natural origin") > 0 Then
                 'Central Meridian or Longitude of origin (pp)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.pp = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "pp (central meridian/Longitude of origin) = " & JprData.pp & EndLine
             End If
             If InStr(DataList(IndexCnt), "Latitude of natural origin") > 0 Then
                 'latitude of origin (p1)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p1 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p1 (Latitude of origin) = " & JprData.p1 & EndLine
             End If
 
             If InStr(DataList(IndexCnt), "Scale factor at natural origin") > 0 Then
                 'scale factor at origin (p2)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p2 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p2 (scale factor at origin) = " & JprData.p2 & EndLine
             End If
 
             If InStr(DataList(IndexCnt), "False northing") > 0 Then
                 'false northing (p3)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p3 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p3 (false northing) = " & JprData.p3 & EndLine
             End If
 
             If InStr(DataList(IndexCnt), "False easting") > 0 Then
                 'false easting (p4)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p4 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p4 (false easting) = " & JprData.p4 & EndLine
             End If
 
             If InStr(DataList(IndexCnt), "Latitude of 1st standard parallel") > 0 Then
                 'standard parallel 1 (p5)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p5 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p5 (standard parallel 1) = " & JprData.p5 & EndLine
             End If
 
             If InStr(DataList(IndexCnt), "Latitude of 2nd standard parallel") > 0 Then
                 'standard parallel 2 (p6)
-                PlaceholderInteger = InStr(DataList(IndexCnt), ",")
+                Position = InStr(DataList(IndexCnt), ",")
                 JprData.p6 = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - PlaceholderInteger - 1)
+                    Position + 1, Microsoft.VisualBasic.Len(DataList(IndexCnt)) - Position - 1)
                 ExtractDataBox.Text = ExtractDataBox.Text & "p6 (standard parallel 2) = " & JprData.p6 & EndLine
             End If
 
@@ -648,15 +644,15 @@ Public Class SidBuild
                 ' "31N". A one-digit zone reads " 5N" plus the closing quote and becomes "05N".
                 ' The third character then picks the suffix: "t" for N, "j" for S. Without either
                 ' letter, the sign of the center latitude decides, so "31N" becomes "31t".
-                PlaceholderInteger = InStr(DataList(IndexCnt), "UTM zone")
-                PlaceholderString = Mid(DataList(IndexCnt),
-                    PlaceholderInteger + 8, 4)
-                If Microsoft.VisualBasic.Right(PlaceholderString, 1) = Chr(34) Then
-                    PlaceholderString = "0" & Mid(PlaceholderString, 2, 2)
+                Position = InStr(DataList(IndexCnt), "UTM zone")
+                ZoneString = Mid(DataList(IndexCnt),
+                    Position + 8, 4)
+                If Microsoft.VisualBasic.Right(ZoneString, 1) = C34 Then
+                    ZoneString = "0" & Mid(ZoneString, 2, 2)
                 Else
-                    PlaceholderString = Trim(PlaceholderString)
+                    ZoneString = Trim(ZoneString)
                 End If
-                JprData.zn = PlaceholderString
+                JprData.zn = ZoneString
 
                 Select Case Microsoft.VisualBasic.Mid(JprData.zn, 3, 1)
                     Case "N", "n"
