@@ -39,12 +39,12 @@ Public Class CalcDpi
     Private Sub PhyHeightValue_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PhyHeightValue.KeyPress
         'only let 0..9, ., and systemkeys input for Physical height
         If Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or CStr(e.KeyChar) = "." Or e.KeyChar = ControlChars.Cr) Then
-            ' Replacing the character with Chr(0) drops the keystroke.
-            e.KeyChar = Chr(0)
+            ' Replacing the character with NullChar drops the keystroke.
+            e.KeyChar = ControlChars.NullChar
         Else
             'In a double there cannot be two decimalpoints
             If CStr(e.KeyChar) = "." And InStr(PhyHeightValue.Text, ".") > 0 Then
-                e.KeyChar = Chr(0)
+                e.KeyChar = ControlChars.NullChar
             End If
             'if Enter is pressed, focus on next Widthbox
             If e.KeyChar = ControlChars.Cr Then
@@ -58,11 +58,11 @@ Public Class CalcDpi
     Private Sub PhyWidthValue_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PhyWidthValue.KeyPress
         'only let 0..9, ., and systemkeys input for Physical width 
         If Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or CStr(e.KeyChar) = "." Or e.KeyChar = ControlChars.Cr) Then
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         Else
             'In a double there cannot be two decimalpoints
             If CStr(e.KeyChar) = "." And InStr(PhyWidthValue.Text, ".") > 0 Then
-                e.KeyChar = Chr(0)
+                e.KeyChar = ControlChars.NullChar
             End If
             'if Enter is pressed, focus on next Heightbox
             If e.KeyChar = ControlChars.Cr Then
@@ -74,7 +74,7 @@ Public Class CalcDpi
     Private Sub PixHeightValue_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PixHeightValue.KeyPress
         'let only 0..9 and systemkeys input for height in pixel 
         If Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = ControlChars.Cr) Then
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         Else
             'if Enter is pressed, focus next pixel widthbox
             If e.KeyChar = ControlChars.Cr Then
@@ -86,7 +86,7 @@ Public Class CalcDpi
     Private Sub PixwidthValue_KeyPress(sender As Object, e As KeyPressEventArgs) Handles PixWidthValue.KeyPress
         'let only 0..9 and systemkeys input for width in pixel 
         If Not (Char.IsDigit(e.KeyChar) Or Char.IsControl(e.KeyChar) Or e.KeyChar = ControlChars.Cr) Then
-            e.KeyChar = Chr(0)
+            e.KeyChar = ControlChars.NullChar
         Else
             'if Enter is pressed, focus next physical heightbox
             If e.KeyChar = ControlChars.Cr Then

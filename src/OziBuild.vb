@@ -542,7 +542,7 @@ Public Class OziBuild
     End Sub
     Private Sub DpiBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DpiBox.KeyPress
         ' Only Enter triggers the rebuild.
-        If JprDataBox.Text <> "" And e.KeyChar = CChar(vbCr) Then
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then
             If JprData.sr <> Val(DpiBox.Text) Then
                 JprDataBox.Text = CStr(BuildJprContent("dpi"))
                 SaveItem.Select()
@@ -558,7 +558,7 @@ Public Class OziBuild
         End If
     End Sub
     Private Sub ScaleBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ScaleBox.KeyPress
-        If JprDataBox.Text <> "" And e.KeyChar = CChar(vbCr) Then
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then
             If JprData.sc <> Val(ScaleBox.Text) Then
                 JprDataBox.Text = CStr(BuildJprContent("scale"))
                 SaveItem.Select()

@@ -849,7 +849,7 @@ Public Class PdfBuild
     End Sub
 
     Private Sub DpiBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DpiBox.KeyPress
-        If JprDataBox.Text <> "" And e.KeyChar = Chr(13) Then
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then
             If JprData.sr <> Val(DpiBox.Text) Then
                 JprDataBox.Text = CStr(BuildJprContent("dpi"))
                 SaveItem.Select()
@@ -868,7 +868,7 @@ Public Class PdfBuild
     End Sub
 
     Private Sub ScaleBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ScaleBox.KeyPress
-        If JprDataBox.Text <> "" And e.KeyChar = Chr(13) Then
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then
             If JprData.sc <> Val(ScaleBox.Text) Then
                 JprDataBox.Text = CStr(BuildJprContent("scale"))
                 SaveItem.Select()

@@ -808,7 +808,7 @@ Public Class TiffBuild
     End Sub
 
     Private Sub DpiBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles DpiBox.KeyPress     'Enter is pressed
-        If JprDataBox.Text <> "" And e.KeyChar = ChrW(13) Then                                      'Check or data is available            
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then                                      'Check or data is available            
             If JprData.sr <> Val(DpiBox.Text) Then                                                  'Only changes when the new value differs
                 JprData.sr = Val(DpiBox.Text)                                                       'Set the value
                 Call BuildItem_Click(sender, e)                                                     'Build new jpr-data
@@ -828,7 +828,7 @@ Public Class TiffBuild
     End Sub
 
     Private Sub ScaleBox_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ScaleBox.KeyPress       'Enter is pressed
-        If JprDataBox.Text <> "" And e.KeyChar = ChrW(13) Then                                              'Check or data is available 
+        If JprDataBox.Text <> "" And e.KeyChar = vbCr Then                                              'Check or data is available 
             If JprData.sc <> Val(ScaleBox.Text) Then                                                        'Only changes when the new value differs
                 JprDataBox.Text = BuildJprContent("scale")                                                  'Build new jpr-data
                 SaveItem.Select()
