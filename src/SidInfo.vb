@@ -63,19 +63,18 @@ Public Class SidInfo
     Private Sub PrintDataNoClrItem_Click(sender As Object, e As EventArgs) Handles PrintDataNoClrItem.Click
         Dim Info As String() = Split(GeoDataBox.Text, Common.EndLine)
         Dim A As Integer
-        ' This local hides the form's Text property inside this method.
-        Dim Text As String = ""
+        Dim PrintText As String = ""
 
         For A = 0 To Info.Count - 1
             ' Stops at the first line that starts with "band " in any case, so every line after it
             ' is dropped too, even lines that are not band data. If no such line exists, the whole
             ' text is printed.
             If LCase(Strings.Left(Info(A), 5)) <> "band " Then
-                Text &= Info(A) & Common.EndLine
+                PrintText &= Info(A) & Common.EndLine
             Else
                 Exit For
             End If
         Next
-        Call StartMenu.PrintContent(Text, GeoDataBox.Font, LandscapeItem.Checked)
+        Call StartMenu.PrintContent(PrintText, GeoDataBox.Font, LandscapeItem.Checked)
     End Sub
 End Class

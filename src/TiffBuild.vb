@@ -754,7 +754,7 @@ Public Class TiffBuild
     ''' Converts the NEATLINE map coordinates into pixel positions measured from the upper-left
     ''' corner. Each vertex's distance from reference point 1 is divided by ps, so ps must be above
     ''' zero, which the caller checks. Worked example for a north-up map, where the top edge has
-    ''' deltaY 0 and so BsinA is 0: a vertex 100 east and 50 south of the corner with ps 1 gives
+    ''' deltaY 0 and so TopEdgeAngle is 0: a vertex 100 east and 50 south of the corner with ps 1 gives
     ''' deltaP 111.8, angle -0.4636, alpha 0.4636, so x 100 and y 50. Negating the angle turns map
     ''' northings, which grow upward, into image rows, which grow downward.
     ''' </summary>
@@ -766,7 +766,7 @@ Public Class TiffBuild
         Dim deltaP As Double = (deltaX ^ 2 + deltaY ^ 2) ^ 0.5                                  'Calculate siede length image corner point P0-P1
         Dim SinA As Double = deltaY / deltaP                                                    'Determine Sin based on deltaP and deltaY
         Dim AsinA As Double = Math.Asin(SinA)                                                   'Angle P0-P1
-        Dim BsinA As Double = AsinA                                                             'Angle P0-P1, added back
+        Dim TopEdgeAngle As Double = AsinA                                                             'Angle P0-P1, added back
         Dim PixelDistance As Double = JprData.ps                                                'PixelDistance (ps) should be defined 
         Dim i As Integer
         For i = 1 To VertexPoint.Length - 1
@@ -783,7 +783,7 @@ Public Class TiffBuild
             Else
                 AsinA = Math.PI - Math.Asin(SinA)
             End If
-            Dim alpha As Double = (-AsinA) + BsinA
+            Dim alpha As Double = (-AsinA) + TopEdgeAngle
             Dim dPixel As Double = deltaP / PixelDistance
             VertexPoint(i).x = Math.Round(dPixel * Math.Cos(alpha), 0)
             VertexPoint(i).y = Math.Round(dPixel * Math.Sin(alpha), 0)

@@ -68,9 +68,7 @@ Public Class TiffInfo
             .Multiselect = False
         End With
 
-        Dim DialogResult As DialogResult = SelectFile.ShowDialog()
-
-        If DialogResult <> DialogResult.OK Then
+        If SelectFile.ShowDialog() <> DialogResult.OK Then
             ' Selected cancel
             FileValue.Text = ""
             MsgBox("No file was selected!", vbExclamation, AppName & " - Warning")
@@ -103,21 +101,21 @@ Public Class TiffInfo
 
         Dim StrRows() As String = Split(GeoDataBox.Text, EndLine)
         Dim Cnt As Integer
-        Dim Text As String = ""
+        Dim PrintText As String = ""
 
         For Cnt = 0 To StrRows.Count - 1
             ' Everything from the first row starting with "band " (any case) onward is dropped,
             ' even later rows that are not band data.
             If LCase(Microsoft.VisualBasic.Left(StrRows(Cnt), 5)) <> "band " Then
                 ' Each kept row gets EndLine, so the printed text always ends with a line break.
-                Text = Text & StrRows(Cnt) & EndLine
+                PrintText = PrintText & StrRows(Cnt) & EndLine
             Else
                 ' Exit loop
                 Exit For
             End If
         Next
 
-        StartMenu.PrintContent(Text, GeoDataBox.Font, LandscapeItem.Checked)
+        StartMenu.PrintContent(PrintText, GeoDataBox.Font, LandscapeItem.Checked)
 
     End Sub
 
