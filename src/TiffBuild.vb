@@ -560,7 +560,7 @@ Public Class TiffBuild
             If (InStr(GeoDataLines(i), "UTM zone") > 0) And (InStr(GeoDataLines(i), "CONVERSION") > 0) Then    '*** UTM ZONE ***
                 j = InStr(GeoDataLines(i), "UTM zone")
                 LineStr = Mid(GeoDataLines(i), j + 8, 4)
-                If Strings.Right(LineStr, 1) = """" Then
+                If Strings.Right(LineStr, 1) = C34 Then
                     LineStr = "0" & Mid(LineStr, 2, 2)
                 Else
                     LineStr = Trim(LineStr)
