@@ -26,7 +26,7 @@ Partial Class StartMenu
         Me.TopStrip = New System.Windows.Forms.MenuStrip()
         Me.FileItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.IniItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem3 = New System.Windows.Forms.ToolStripSeparator()
+        Me.DashFile = New System.Windows.Forms.ToolStripSeparator()
         Me.EndItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InfoItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InfoPdfItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -35,7 +35,7 @@ Partial Class StartMenu
         Me.DashInfo = New System.Windows.Forms.ToolStripSeparator()
         Me.InfoOziItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.InfoImageItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolStripMenuItem1 = New System.Windows.Forms.ToolStripSeparator()
+        Me.DashJpr = New System.Windows.Forms.ToolStripSeparator()
         Me.InfoJprItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.BuildItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Pdf2JprItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -44,7 +44,7 @@ Partial Class StartMenu
         Me.DashBuild = New System.Windows.Forms.ToolStripSeparator()
         Me.Map2JprItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.Mobac2JprItem = New System.Windows.Forms.ToolStripMenuItem()
-        Me.ToolsToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.ToolsItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.CalcDpiItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConvOziItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ConvMrSidItem = New System.Windows.Forms.ToolStripMenuItem()
@@ -60,7 +60,7 @@ Partial Class StartMenu
         'TopStrip
         '
         Me.TopStrip.Font = New System.Drawing.Font("Microsoft Sans Serif", 9.75!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
-        Me.TopStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileItem, Me.InfoItem, Me.BuildItem, Me.ToolsToolStripMenuItem})
+        Me.TopStrip.Items.AddRange(New System.Windows.Forms.ToolStripItem() {Me.FileItem, Me.InfoItem, Me.BuildItem, Me.ToolsItem})
         Me.TopStrip.Location = New System.Drawing.Point(0, 0)
         Me.TopStrip.Name = "TopStrip"
         Me.TopStrip.Padding = New System.Windows.Forms.Padding(8, 3, 0, 3)
@@ -70,7 +70,7 @@ Partial Class StartMenu
         '
         'FileItem
         '
-        Me.FileItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.IniItem, Me.ToolStripMenuItem3, Me.EndItem})
+        Me.FileItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.IniItem, Me.DashFile, Me.EndItem})
         Me.FileItem.Name = "FileItem"
         Me.FileItem.Size = New System.Drawing.Size(42, 20)
         Me.FileItem.Text = "&File"
@@ -81,10 +81,10 @@ Partial Class StartMenu
         Me.IniItem.Size = New System.Drawing.Size(192, 22)
         Me.IniItem.Text = "Find &OSGeo4W.bat"
         '
-        'ToolStripMenuItem3
+        'DashFile
         '
-        Me.ToolStripMenuItem3.Name = "ToolStripMenuItem3"
-        Me.ToolStripMenuItem3.Size = New System.Drawing.Size(189, 6)
+        Me.DashFile.Name = "DashFile"
+        Me.DashFile.Size = New System.Drawing.Size(189, 6)
         '
         'EndItem
         '
@@ -94,7 +94,7 @@ Partial Class StartMenu
         '
         'InfoItem
         '
-        Me.InfoItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InfoPdfItem, Me.InfoTifItem, Me.InfoMrSidItem, Me.DashInfo, Me.InfoOziItem, Me.InfoImageItem, Me.ToolStripMenuItem1, Me.InfoJprItem})
+        Me.InfoItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.InfoPdfItem, Me.InfoTifItem, Me.InfoMrSidItem, Me.DashInfo, Me.InfoOziItem, Me.InfoImageItem, Me.DashJpr, Me.InfoJprItem})
         Me.InfoItem.Name = "InfoItem"
         Me.InfoItem.Size = New System.Drawing.Size(85, 20)
         Me.InfoItem.Text = "&Information"
@@ -134,10 +134,10 @@ Partial Class StartMenu
         Me.InfoImageItem.Size = New System.Drawing.Size(169, 22)
         Me.InfoImageItem.Text = "Image-file"
         '
-        'ToolStripMenuItem1
+        'DashJpr
         '
-        Me.ToolStripMenuItem1.Name = "ToolStripMenuItem1"
-        Me.ToolStripMenuItem1.Size = New System.Drawing.Size(166, 6)
+        Me.DashJpr.Name = "DashJpr"
+        Me.DashJpr.Size = New System.Drawing.Size(166, 6)
         '
         'InfoJprItem
         '
@@ -187,12 +187,12 @@ Partial Class StartMenu
         Me.Mobac2JprItem.Size = New System.Drawing.Size(208, 22)
         Me.Mobac2JprItem.Text = "From Mobac Map-File"
         '
-        'ToolsToolStripMenuItem
+        'ToolsItem
         '
-        Me.ToolsToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalcDpiItem, Me.ConvOziItem, Me.ConvMrSidItem, Me.EditJprItem})
-        Me.ToolsToolStripMenuItem.Name = "ToolsToolStripMenuItem"
-        Me.ToolsToolStripMenuItem.Size = New System.Drawing.Size(55, 20)
-        Me.ToolsToolStripMenuItem.Text = "&Tools"
+        Me.ToolsItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.CalcDpiItem, Me.ConvOziItem, Me.ConvMrSidItem, Me.EditJprItem})
+        Me.ToolsItem.Name = "ToolsItem"
+        Me.ToolsItem.Size = New System.Drawing.Size(55, 20)
+        Me.ToolsItem.Text = "&Tools"
         '
         'CalcDpiItem
         '
@@ -282,7 +282,7 @@ Partial Class StartMenu
     Friend WithEvents FileItem As ToolStripMenuItem
     Friend WithEvents IniItem As ToolStripMenuItem
     Friend WithEvents EndItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem3 As ToolStripSeparator
+    Friend WithEvents DashFile As ToolStripSeparator
     Friend WithEvents InfoItem As ToolStripMenuItem
     Friend WithEvents InfoPdfItem As ToolStripMenuItem
     Friend WithEvents InfoTifItem As ToolStripMenuItem
@@ -296,14 +296,14 @@ Partial Class StartMenu
     Friend WithEvents Disclaimer As Label
     Friend WithEvents BottomStrip As StatusStrip
     Friend WithEvents OsGeoPath As ToolStripStatusLabel
-    Friend WithEvents ToolsToolStripMenuItem As ToolStripMenuItem
+    Friend WithEvents ToolsItem As ToolStripMenuItem
     Friend WithEvents CalcDpiItem As ToolStripMenuItem
     Friend WithEvents ConvOziItem As ToolStripMenuItem
     Friend WithEvents DashInfo As ToolStripSeparator
     Friend WithEvents DashBuild As ToolStripSeparator
     Friend WithEvents InfoMrSidItem As ToolStripMenuItem
     Friend WithEvents ConvMrSidItem As ToolStripMenuItem
-    Friend WithEvents ToolStripMenuItem1 As ToolStripSeparator
+    Friend WithEvents DashJpr As ToolStripSeparator
     Friend WithEvents InfoJprItem As ToolStripMenuItem
     Friend WithEvents MrSid2JprItem As ToolStripMenuItem
     Friend WithEvents EditJprItem As ToolStripMenuItem
