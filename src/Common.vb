@@ -99,7 +99,6 @@ Public Module Common
     ''' and Ext tif; /maps/a.b.tif gives Path /maps/ and the same Name, ShortName and Ext.
     ''' </summary>
     Public Function SplitFileName(FileNameString As String) As FileNameStructure
-        Dim FileNameLength As Integer
         Dim StringPointer As Integer
         Dim FileName As FileNameStructure
         FileName.LongName = ""
@@ -112,7 +111,6 @@ Public Module Common
 
         If InStr(FileNameString, "\") > 0 Or InStr(FileNameString, "/") > 0 Then
 
-            FileNameLength = Len(FileNameString)
             ' The InStr check guarantees a match before StringPointer reaches 0, where Mid would
             ' throw.
             For StringPointer = Len(FileNameString) To 0 Step -1
@@ -125,8 +123,6 @@ Public Module Common
         Else
             FileName.Name = FileNameString
         End If
-
-        FileNameLength = Len(FileName.Name)
 
         If InStr(FileName.Name, ".") > 0 Then
 
