@@ -106,7 +106,6 @@ Public Class PdfBuild
     End Sub
 
     Private Sub SelectItem_Click(sender As Object, e As EventArgs) Handles SelectItem.Click
-        Dim LinePos As Integer
         Dim ImageFileName As String
 
         FileValue.Text = ""
@@ -158,8 +157,7 @@ Public Class PdfBuild
 
             ' This marker is also what ExtractItem uses to split the output into blocks. Without
             ' it, extraction stays disabled.
-            LinePos = InStr(GeoData, "Coordinate System is:")
-            If LinePos = 0 Then
+            If InStr(GeoData, "Coordinate System is:") = 0 Then
                 MsgBox("The GeoPDF-file doesn't contain geographic data!", MsgBoxStyle.Exclamation, AppName & " - Warning")
                 ExtractItem.Enabled = False
                 BuildItem.Enabled = False

@@ -91,7 +91,6 @@ Public Class TiffBuild
     ''' </summary>
     Private Sub SelectItem_Click(sender As Object, e As EventArgs) Handles SelectItem.Click
         'Select a GeoTIFF-file
-        Dim InString As Integer
 
         FileValue.Text = ""                             'Start empty
         GeoDataBox.Text = ""                            'Output empty
@@ -125,8 +124,7 @@ Public Class TiffBuild
             GeoDataBox.Text = GeoData                                   'Output up in box.
             ' InStr returns 0 when the text is missing; the report is still shown, but extraction
             ' stays disabled.
-            InString = InStr(GeoData, "Coordinate System is:")          'Chcek is the function is succes
-            If InString = 0 Then
+            If InStr(GeoData, "Coordinate System is:") = 0 Then
                 MsgBox("The GeoTIFF-file doesn't contain geographic data!",
                 vbOKOnly Or vbExclamation,
                 AppName & " Warning")
