@@ -49,9 +49,9 @@ Public Class ConvOzi
             Me.MapFile = Common.SplitFileName(Common.SelectFile.FileName)
             MapFileValue.Text = Me.MapFile.LongName
             Dim SourceText As String = My.Computer.FileSystem.ReadAllText(Me.MapFile.LongName)
-            Dim Strings() As String = Split(SourceText, Common.EndLine)
+            Dim MapLines() As String = Split(SourceText, Common.EndLine)
             ' A file of fewer than three lines names no image, so it counts as naming no OZI-file.
-            Dim Item As Common.FileNameStructure = Common.SplitFileName(If(Strings.Length > 2, Strings(2), ""))
+            Dim Item As Common.FileNameStructure = Common.SplitFileName(If(MapLines.Length > 2, MapLines(2), ""))
             If LCase(Microsoft.VisualBasic.Strings.Left(Item.Ext, 3)) <> "ozf" Then
                 ConvertItem.Enabled = False
                 MsgBox("Matching file " & Item.Name & " isn't an OZI-file!", vbOKOnly + vbExclamation, Common.AppName & " - Warning")
