@@ -45,19 +45,7 @@ Public Class JprEdit
 
     Private Sub CloseItem_Click(sender As Object, e As EventArgs) Handles CloseItem.Click
 
-        ' Unsaved changes are found by comparing the text with StartText, which is set after every
-        ' load and save.
-        If Not (DataBox.Text = StartText) Then
-
-            Dim AnswerToCheck = MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning")
-
-            If AnswerToCheck = vbYes Then
-                Call SaveItem_Click(sender, e)
-            Else
-                Call DiscardItem_Click(sender, e)
-            End If
-        End If
-
+        ' JprEdit_Closing offers to save unsaved changes.
         Me.Close()
     End Sub
 
@@ -114,6 +102,8 @@ Public Class JprEdit
 
     Private Sub OfferToSave(sender As Object, e As EventArgs)
 
+        ' Unsaved changes are found by comparing the text with StartText, which is set after every
+        ' load and save.
         If Not (DataBox.Text = StartText) AndAlso MsgBox("The JPR-data aren't saved. Do you want to save them?", vbYesNo + vbQuestion, "Warning") = vbYes Then Call SaveItem_Click(sender, e)
 
     End Sub
